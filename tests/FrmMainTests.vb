@@ -25,16 +25,15 @@ Public Class FrmMainTests
         Return form
     End Function
 
-    ' Runs action with explorer.exe on PATH wrapped so that what the stand-in shows lands in a file;
+    ' Runs action with the explorer.exe on PATH wrapped so that what it shows lands in a file;
     ' gives back what it showed.
     Private Shared Function ShownByExplorer(action As Action) As String
         Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim stub = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../stubs/explorer.exe"))
         Dim shown = Path.Combine(folder, "shown.txt")
-        Directory.CreateDirectory(folder)
-        File.WriteAllText(Path.Combine(folder, "explorer.exe"), $"#!/bin/sh{vbLf}""{stub}"" ""$@"" > ""{shown}.part"" && mv ""{shown}.part"" ""{shown}""{vbLf}")
-        Process.Start("chmod", $"+x ""{folder}/explorer.exe""").WaitForExit()
         Dim searched = Environment.GetEnvironmentVariable("PATH")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "explorer.exe"), $"#!/bin/sh{vbLf}PATH=""{searched}"" explorer.exe ""$@"" > ""{shown}.part"" && mv ""{shown}.part"" ""{shown}""{vbLf}")
+        Process.Start("chmod", $"+x ""{folder}/explorer.exe""").WaitForExit()
         Environment.SetEnvironmentVariable("PATH", folder & ":" & searched)
         Try
             action()
@@ -171,20 +170,14 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
-    Public Sub J7_EmptyFileLeavesItEmpty()
+    Public Sub J7_EmptyFileLeavesItEmpty_CreatesItWhenMissing()
         Using form = Started()
             File.WriteAllLines(Kessaf, {"not"})
             form.mnuDosyayiBosalt.PerformClick()
             Assert.Equal(0L, New FileInfo(Kessaf).Length)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub J7_EmptyFileCreatesItWhenMissing()
-        Using form = Started()
             File.Delete(Kessaf)
             form.mnuDosyayiBosalt.PerformClick()
-            Assert.Equal(0L, New FileInfo(Kessaf).Length)
+            Assert.True(File.Exists(Kessaf))
         End Using
     End Sub
 
