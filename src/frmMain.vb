@@ -114,7 +114,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuDosyayiAc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDosyayiAc.Click
-        Shell("explorer.exe " & Application.StartupPath & "\kessaf.txt", AppWinStyle.NormalFocus)
+        Shell("explorer.exe """ & Application.StartupPath & "\kessaf.txt""", AppWinStyle.NormalFocus)
     End Sub
 
     Private Sub mnuCybeLor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCybeLor.Click
