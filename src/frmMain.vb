@@ -86,7 +86,7 @@ Public Class frmMain
 #End Region
 
     Private Sub txtKessaf_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtKessaf.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' The file is opened and closed for each line, so it is not held open between entries.
             ' An empty box still writes a blank line.
             Dim writer As New IO.StreamWriter(Application.StartupPath & "\kessaf.txt", True)
