@@ -13,19 +13,19 @@ Public Class frmMain
 #Region "form showhide code"
 
     ''' <summary>
-    ''' Puts the whole form on screen, its right edge 15 px inside the working area. ShowForm leaves
+    ''' Puts the whole form on screen, its right edge 15 px inside the working area. HideForm leaves
     ''' only a 15 px strip visible.
     ''' </summary>
-    Private Sub HideForm()
+    Private Sub ShowForm()
         Me.Top = 100
         Me.Left = Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - 15 - Me.Width
     End Sub
-    Private Sub ShowForm()
+    Private Sub HideForm()
         Me.Top = 100
         Me.Left = Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - 15
     End Sub
     ''' <summary>
-    ''' Returns 0 when Left equals the HideForm position, otherwise -1.
+    ''' Returns 0 when Left equals the ShowForm position, otherwise -1.
     ''' </summary>
     Private Function FormHidden() As Integer
         If Me.Left = Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - 15 - Me.Width Then Return 0
@@ -35,14 +35,14 @@ Public Class frmMain
 
     Private Sub frmMain_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
 
-        ' FormHidden() returns 0 only at the HideForm position, so a double-click toggles between
-        ' the two positions. Both remaining branches call ShowForm.
+        ' FormHidden() returns 0 only at the ShowForm position, so a double-click toggles between
+        ' the two positions. Both remaining branches call HideForm.
         If Not FormHidden() = 0 Then
-            HideForm()
+            ShowForm()
         ElseIf Not FormHidden() Then
-            ShowForm()
+            HideForm()
         Else
-            ShowForm()
+            HideForm()
         End If
 
     End Sub
@@ -55,7 +55,7 @@ Public Class frmMain
 
         Dim To_Click As System.Drawing.Point
         ' Not on an Integer is bitwise: Not 0 = -1 (true), Not -1 = 0 (false). So the menu opens
-        ' only at the HideForm position.
+        ' only at the ShowForm position.
         If Not FormHidden() Then
             'rclick = 0 
             'normal position = -1 
@@ -143,8 +143,8 @@ Public Class frmMain
     Private Sub tmrShowHide_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrShowHide.Tick
         ' Runs on every tick of a timer enabled at design time. Whenever another window has focus,
         ' the form falls back to the strip position.
-        If Form.ActiveForm IsNot Me Then ShowForm()
-        If FormHidden() = -1 Then ShowForm()
+        If Form.ActiveForm IsNot Me Then HideForm()
+        If FormHidden() = -1 Then HideForm()
     End Sub
 
     Private Sub niNotifier_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles niNotifier.MouseClick
